@@ -1,0 +1,5 @@
+Option Strict Off
+Option Explicit On
+Partial Friend Class frmResources
+
+End Class

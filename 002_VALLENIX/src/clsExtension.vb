@@ -1,0 +1,167 @@
+Option Compare Text
+
+Imports System.Runtime.InteropServices
+Imports ESRI.ArcGIS.Framework
+Imports ESRI.ArcGIS.ADF.CATIDs
+Imports ESRI.ArcGIS.ArcMapUI
+Imports ESRI.ArcGIS.esriSystem
+
+<Guid("C19FC79C-437C-457C-9456-5061EDACD1B6"), ClassInterface(ClassInterfaceType.None), ProgId("VALLENIX.Extension"), _
+ComClass("C19FC79C-437C-457C-9456-5061EDACD1B6", "17CFE283-325C-49B0-A10A-C7E35A9714D1", "094C9B3C-1453-4232-B4FC-83D8E4849BC6")> _
+Partial Public Class clsExtension
+    Implements IExtension
+    ' Implements IExtension In order for this class to be usable As an extension.
+
+    'codes for registering only in ArcMap
+#Region "Component Category Registration"
+    <ComRegisterFunction()> _
+    <ComVisible(False)> _
+    Public Shared Sub RegisterFunction(ByVal registerType As Type)
+        'Required for ArcGIS Component Category Registrar support
+        ArcGISCategoryRegistration(registerType)
+    End Sub
+
+    <ComUnregisterFunction()> _
+    <ComVisible(False)> _
+    Public Shared Sub UnregisterFunction(ByVal registerType As Type)
+        'Required for ArcGIS Component Category Registrar support
+        ArcGISCategoryUnregistration(registerType)
+    End Sub
+
+    Private Shared Sub ArcGISCategoryRegistration(ByVal registerType As Type)
+        Dim regKey As String = String.Format("HKEY_CLASSES_ROOT\CLSID\{{{0}}}", registerType.GUID)
+        ' Registering in the ArcMap extension category makes ArcMap load this class and call
+        ' Startup.
+        MxExtension.Register(regKey)
+
+    End Sub
+    Private Shared Sub ArcGISCategoryUnregistration(ByVal registerType As Type)
+        Dim regKey As String = String.Format("HKEY_CLASSES_ROOT\CLSID\{{{0}}}", registerType.GUID)
+        MxExtension.Unregister(regKey)
+
+    End Sub
+
+#End Region
+
+    Public Sub New()
+        MyBase.New()
+    End Sub
+
+    Public ReadOnly Property Name() As String Implements IExtension.Name
+        Get
+            Return "VALLENIX"
+        End Get
+    End Property
+
+
+    ''' <summary>
+    ''' Dropping these references lets the application and document be released once ArcMap shuts
+    ''' down.
+    ''' </summary>
+    Public Sub Shutdown() Implements IExtension.Shutdown
+        m_docEvents = Nothing
+        m_application = Nothing
+        m_MXDoc = Nothing
+    End Sub
+
+
+    Public Sub Startup(ByRef initializationData As Object) Implements IExtension.Startup
+        Try
+            ' If initializationData is not an application, no document events are wired.
+            m_application = CType(initializationData, IApplication)
+
+
+            If m_application Is Nothing Then Exit Sub
+            m_MXDoc = CType(m_application.Document, IMxDocument)
+
+            'setup msg handler for newDocument event
+            SetUpDocumentEvent(m_application.Document)
+
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        End Try
+    End Sub
+
+
+    ''' <summary>
+    ''' Adds the legend label command to the feature layer context menu when a new document is
+    ''' created.
+    ''' </summary>
+    Private Sub OnNewDocument()
+
+        Dim pApplication As IApplication
+        Dim pCommandBar As ICommandBar
+        Dim pMxDocument As IMxDocument
+
+        ' AppRef returns the running application. It can only be created inside that application's
+        ' process.
+        Dim pRefType As Type = Type.GetTypeFromProgID("esriFramework.AppRef")
+        Dim obj As Object = Activator.CreateInstance(pRefType)
+        pApplication = obj
+
+        pMxDocument = pApplication.Document
+        'get command bar
+
+        Dim pUID As IUID
+        pUID = New UIDClass
+        ' This is the ProgID of ArcMap's feature layer context menu.
+        pUID.Value = "esriArcMapUI.FeatureLayerContextMenu"
+
+        pCommandBar = pApplication.Document.CommandBars.Find(pUID)
+
+        Dim pCommandItem As ICommandItem
+
+        ' Find returns Nothing when the menu is not found, and then nothing is added.
+        If Not pCommandBar Is Nothing Then
+            ' Type.Missing leaves the optional position unset, so the item goes at the end of the
+            ' menu.
+            Dim position As Object = System.Type.Missing
+            pUID = New UIDClass
+            ' This must match the ProgId attribute on ELDARELCommand.
+            pUID.Value = "VALLENIX.ELDARELCommand"
+
+            pCommandBar.Add(pUID, position)
+        End If
+
+        pUID = Nothing
+
+
+    End Sub
+
+    ''' <summary>
+    ''' Same as OnNewDocument, but for a document that has been opened.
+    ''' </summary>
+    Private Sub OnOpenDocument()
+
+        Dim pApplication As IApplication
+        Dim pCommandBar As ICommandBar
+        Dim pMxDocument As IMxDocument
+
+        Dim pRefType As Type = Type.GetTypeFromProgID("esriFramework.AppRef")
+        Dim obj As Object = Activator.CreateInstance(pRefType)
+        pApplication = obj
+
+        pMxDocument = pApplication.Document
+
+        'get command bar
+        Dim pUID As IUID
+        pUID = New UIDClass
+        pUID.Value = "esriArcMapUI.FeatureLayerContextMenu"
+
+        pCommandBar = pApplication.Document.CommandBars.Find(pUID)
+
+        Dim pCommandItem As ICommandItem
+
+        If Not pCommandBar Is Nothing Then
+            Dim position As Object = System.Type.Missing
+            pUID = New UIDClass
+            pUID.Value = "VALLENIX.ELDARELCommand"
+
+            pCommandBar.Add(pUID, position)
+        End If
+
+        pUID = Nothing
+
+    End Sub
+
+End Class
