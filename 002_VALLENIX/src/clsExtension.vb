@@ -6,7 +6,7 @@ Imports ESRI.ArcGIS.ADF.CATIDs
 Imports ESRI.ArcGIS.ArcMapUI
 Imports ESRI.ArcGIS.esriSystem
 
-<Guid("C19FC79C-437C-457C-9456-5061EDACD1B6"), ClassInterface(ClassInterfaceType.None), ProgId("VALLENIX.Extension"), _
+<ProgId("VALLENIX.Extension"), _
 ComClass("C19FC79C-437C-457C-9456-5061EDACD1B6", "17CFE283-325C-49B0-A10A-C7E35A9714D1", "094C9B3C-1453-4232-B4FC-83D8E4849BC6")> _
 Partial Public Class clsExtension
     Implements IExtension
@@ -33,6 +33,9 @@ Partial Public Class clsExtension
         ' Registering in the ArcMap extension category makes ArcMap load this class and call
         ' Startup.
         MxExtension.Register(regKey)
+        ' The settings keys that the dialog's Options, Quick Picks and Register handlers open.
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\SelriNex\LegendSymbolLabeler").Close()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\SelriNex\LegendSymbolLabeler").Close()
 
     End Sub
     Private Shared Sub ArcGISCategoryUnregistration(ByVal registerType As Type)
@@ -43,8 +46,22 @@ Partial Public Class clsExtension
 
 #End Region
 
+    Private m_application As IApplication
+    Private m_MXDoc As IMxDocument
+    Private m_docEvents As IDocumentEvents_Event
+
     Public Sub New()
         MyBase.New()
+    End Sub
+
+    ''' <summary>
+    ''' Hands the document's NewDocument and OpenDocument events to OnNewDocument and
+    ''' OnOpenDocument.
+    ''' </summary>
+    Private Sub SetUpDocumentEvent(ByVal myDocument As IDocument)
+        m_docEvents = CType(myDocument, IDocumentEvents_Event)
+        AddHandler m_docEvents.NewDocument, AddressOf OnNewDocument
+        AddHandler m_docEvents.OpenDocument, AddressOf OnOpenDocument
     End Sub
 
     Public ReadOnly Property Name() As String Implements IExtension.Name

@@ -14,9 +14,7 @@ Imports FENDEVEXExceptionHandler
 ''' <summary>
 ''' Summary description for ELDARELCommand.
 ''' </summary>
-<Guid("6E45803F-151C-476C-86BC-54BCB5704E0E"), _
-ClassInterface(ClassInterfaceType.None), _
-ProgId("VALLENIX.ELDARELCommand"), _
+<ProgId("VALLENIX.ELDARELCommand"), _
 ComClass(ELDARELCommand.ClassId, ELDARELCommand.InterfaceId, ELDARELCommand.EventsId)> _
 Public NotInheritable Class ELDARELCommand
 	Inherits BaseCommand

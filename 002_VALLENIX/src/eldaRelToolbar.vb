@@ -8,9 +8,7 @@ Imports System.Runtime.InteropServices
 ''' <summary>
 ''' Summary description for ELDARELToolbar.
 ''' </summary>
-<Guid("06E9D7D4-8445-4775-8E4E-03DA82E94E71"), _
-ClassInterface(ClassInterfaceType.None), _
-ProgId("VALLENIX.ELDARELToolbar"), _
+<ProgId("VALLENIX.ELDARELToolbar"), _
 ComClass(ELDARELToolbar.ClassId, ELDARELToolbar.InterfaceId, ELDARELToolbar.EventsId)> _
 Public NotInheritable Class ELDARELToolbar
 	Inherits BaseToolbar
