@@ -15,7 +15,7 @@ namespace ELDAREL
 		/// <summary>
 		/// Builds one label per legend class of the layer's renderer into pLabels, in the class
 		/// order that SetLabels reads. A class without rows gets "$$SKIPPED" when the expression
-		/// holds a field.
+		/// holds a field. $$LABEL is the class's current label.
 		/// </summary>
 		public bool MakeLabels(ref ESRI.ArcGIS.Carto.ILayer pLayer, string pExpression)
 		{
@@ -103,6 +103,12 @@ namespace ELDAREL
 
 				for (int X = 1; X <= pClasses.Count; X++) {
 					Collection pClass = (Collection)pClasses[X];
+					// Once SetLabels has kept the originals, $$LABEL reads them, so applying the
+					// same expression again gives the same labels.
+					if (pOriginalLabels.Count == pClasses.Count) {
+						pClass.Remove(2);
+						pClass.Add(pOriginalLabels[X], null, 2, null);
+					}
 					Collection pRows = (Collection)pClass[3];
 					bool bAllOther = (pRenderer is ESRI.ArcGIS.Carto.IUniqueValueRenderer) && X > ((ESRI.ArcGIS.Carto.IUniqueValueRenderer)pRenderer).ValueCount;
 					if (bAllOther && !pUpdateAllOtherValues) {
@@ -114,7 +120,10 @@ namespace ELDAREL
 						pLabels.Add(WrapLabel(BuildLabel(pClass, pFieldIndexes)));
 					}
 				}
-				if (pLabels.Count > 0) pSampleLabel = pLabels[1];
+				// The sample is the first label made, a skipped class's only when all are skipped.
+				foreach (object sLabel in pLabels) {
+					if (System.Convert.ToString(pSampleLabel) == "" || System.Convert.ToString(pSampleLabel) == "$$SKIPPED") pSampleLabel = sLabel;
+				}
 
 				pStatus = true;
 				return pStatus;
