@@ -403,7 +403,8 @@ namespace ELDAREL
 				pExpression = Strings.Replace(pExpression, "\n", "", 1, -1, CompareMethod.Text);
 				pExpression = Strings.Replace(pExpression, "\r", "", 1, -1, CompareMethod.Text);
 				pExpression = Strings.Replace(pExpression, "\t", "", 1, -1, CompareMethod.Text);
-				if ((string.Compare(pExpression, "", true)==0)) {
+				// Replace gives null for an empty string, so null is the empty expression too.
+				if (string.IsNullOrEmpty(pExpression)) {
 					pMsg = "Expression is empty.";
 				} else {
 					// With no brackets at all, the whole string is plain text and legend tokens.

@@ -102,6 +102,8 @@ Public NotInheritable Class ELDARELCommand
 	''' </summary>
 	Public Overrides ReadOnly Property Enabled() As Boolean
 		Get
+			' Only ArcMap, as OnCreate found it, has the document and contents view read below.
+			If Not TypeOf m_application Is IMxApplication Then Return False
 			Dim pMxDoc As IMxDocument = m_application.Document
             Dim pActiveView As IActiveView = pMxDoc.ActiveView
             Dim pCV As IContentsView = pMxDoc.CurrentContentsView
