@@ -3,15 +3,15 @@ Option Explicit On
 Partial Friend Class FrmList
     Private Sub CmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdCancel.Click
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
     Private Sub CmdOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdOK.Click
 
-        ' The hidden text box keeps the choice for the caller to read after Hide.
+        ' The hidden text box keeps the choice for the caller to read after Close.
         txtCurrentValue.Text = lstChoices.Text
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

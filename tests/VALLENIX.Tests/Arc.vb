@@ -32,6 +32,9 @@ Friend Class Arc
         Legend = New Legend(Doc.FocusMap)
         CType(Doc.PageLayout, PageLayout).AddElement(New MapSurroundFrame With {.MapSurround = Legend}, 0)
         Doc.CurrentContentsView.SelectedItem = Layer
+        ' Each test starts from a fresh install: the settings keys and nothing in them.
+        Registry.CurrentUser.DeleteSubKeyTree(SettingsKey, False)
+        Registry.LocalMachine.DeleteSubKeyTree(SettingsKey, False)
         VALLENIX.clsExtension.RegisterFunction(GetType(VALLENIX.clsExtension))
         Command.OnCreate(App)
     End Sub
@@ -104,15 +107,22 @@ Friend Class Modal
                 m_seen.Add(f)
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Seen.Add(f.Text & If(text Is Nothing, "", ": " & CStr(text.GetValue(f))))
-                Try
-                    If m_answers.Count = 0 Then Throw New InvalidOperationException("Unanswered window: " & Seen.Last())
-                    m_answers.Dequeue()(f)
-                Catch ex As Exception
-                    If m_failure Is Nothing Then m_failure = ex
-                    f.Close()
-                End Try
+                Dim answer As Action(Of Form) = If(m_answers.Count = 0, Nothing, m_answers.Dequeue())
+                ' Answered from the message loop, not from this tick, so that the timer goes on
+                ' ticking for the windows that the answer opens.
+                f.BeginInvoke(New MethodInvoker(Sub() Run(answer, f)))
             End If
         Next
+    End Sub
+
+    Private Sub Run(ByVal answer As Action(Of Form), ByVal f As Form)
+        Try
+            If answer Is Nothing Then Throw New InvalidOperationException("Unanswered window: " & f.Text)
+            answer(f)
+        Catch ex As Exception
+            If m_failure Is Nothing Then m_failure = ex
+            f.Close()
+        End Try
     End Sub
 
     Public Function Done() As List(Of String)
