@@ -66,7 +66,6 @@ namespace ESRI.ArcGIS.Carto
 	public interface IBivariateRenderer : IFeatureRenderer
 	{
 		IFeatureRenderer MainRenderer { get; set; }
-		IFeatureRenderer VariationRenderer { get; set; }
 		void CreateLegend();
 	}
 
@@ -83,7 +82,7 @@ namespace ESRI.ArcGIS.Carto
 		void PartialRefresh(esriViewDrawPhase phase, object Data, IEnvelope envelope);
 	}
 
-	public interface IMapSurround { string Name { get; } }
+	public interface IMapSurround { }
 
 	public interface ILegend : IMapSurround
 	{
@@ -194,7 +193,6 @@ namespace ESRI.ArcGIS.Carto
 	public class BivariateRenderer : IBivariateRenderer
 	{
 		public IFeatureRenderer MainRenderer { get; set; }
-		public IFeatureRenderer VariationRenderer { get; set; }
 
 		/// <summary>The combined legend's classes, as of the last CreateLegend.</summary>
 		public List<KeyValuePair<string, string>> LegendClasses { get; private set; } = new List<KeyValuePair<string, string>>();
@@ -213,8 +211,6 @@ namespace ESRI.ArcGIS.Carto
 		private readonly Map m_map;
 
 		public Legend(Map map) { m_map = map; }
-
-		public string Name { get { return "Legend"; } }
 
 		/// <summary>For each layer, its name and then a (value, label) pair a class.</summary>
 		public List<KeyValuePair<string, string>> Items { get; } = new List<KeyValuePair<string, string>>();

@@ -20,7 +20,6 @@ namespace ESRI.ArcGIS.esriSystem
 
 	public interface IPropertySet
 	{
-		int Count { get; }
 		object GetProperty(string Name);
 		void SetProperty(string Name, object Value);
 	}
@@ -28,7 +27,6 @@ namespace ESRI.ArcGIS.esriSystem
 	public class PropertySet : IPropertySet, stdole.IUnknown
 	{
 		private readonly Dictionary<string, object> m_values = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
-		public int Count { get { return m_values.Count; } }
 		public object GetProperty(string Name) { return m_values[Name]; }
 		public void SetProperty(string Name, object Value) { m_values[Name] = Value; }
 	}
@@ -74,7 +72,7 @@ namespace ESRI.ArcGIS.Display
 
 namespace ESRI.ArcGIS.Framework
 {
-	public interface ICommandItem { string Name { get; } }
+	public interface ICommandItem { }
 
 	public interface ICommandBar : ICommandItem
 	{
@@ -103,8 +101,6 @@ namespace ESRI.ArcGIS.Framework
 
 	public class CommandBar : ICommandBar
 	{
-		public CommandBar(string name) { Name = name; }
-		public string Name { get; }
 		/// <summary>The ProgIds added, in order.</summary>
 		public List<string> Items { get; } = new List<string>();
 		public ICommandItem Add(IUID ID, ref object index) { Items.Add(Convert.ToString(ID.Value)); return null; }
@@ -114,7 +110,7 @@ namespace ESRI.ArcGIS.Framework
 	public class CommandBars : ICommandBars
 	{
 		private readonly Dictionary<string, CommandBar> m_bars = new Dictionary<string, CommandBar>(StringComparer.OrdinalIgnoreCase) {
-			{ "esriArcMapUI.FeatureLayerContextMenu", new CommandBar("esriArcMapUI.FeatureLayerContextMenu") } };
+			{ "esriArcMapUI.FeatureLayerContextMenu", new CommandBar() } };
 
 		public ICommandItem Find(object identifier)
 		{
@@ -131,7 +127,7 @@ namespace ESRI.ArcGIS.Framework
 		public void Show() { Animating = true; }
 		public void Step() { }
 		public void Stop() { Animating = false; }
-		public void Hide() { Animating = false; }
+		public void Hide() { }
 		public string this[int pane]
 		{
 			get { return m_messages.TryGetValue(pane, out string s) ? s : ""; }
@@ -216,11 +212,6 @@ namespace ESRI.ArcGIS.ADF.BaseClasses
 		protected bool m_enabled = true;
 		protected bool m_checked;
 
-		public string Caption { get { return m_caption; } }
-		public string Category { get { return m_category; } }
-		public string Message { get { return m_message; } }
-		public string Name { get { return m_name; } }
-		public string Tooltip { get { return m_toolTip; } }
 		public System.Drawing.Bitmap Bitmap { get { return m_bitmap; } }
 		public virtual bool Enabled { get { return m_enabled; } }
 		public virtual bool Checked { get { return m_checked; } }
@@ -235,7 +226,6 @@ namespace ESRI.ArcGIS.ADF.BaseClasses
 		private readonly List<string> m_items = new List<string>();
 
 		public string Caption { get { return m_barCaption; } }
-		public string Name { get { return m_barID; } }
 		public int ItemCount { get { return m_items.Count; } }
 
 		public void AddItem(string progId) { m_items.Add(progId); }

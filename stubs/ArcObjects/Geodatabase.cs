@@ -59,10 +59,7 @@ namespace ESRI.ArcGIS.Geodatabase
 		string Category { get; }
 	}
 
-	public interface IFeatureClass : ITable
-	{
-		string AliasName { get; }
-	}
+	public interface IFeatureClass : ITable { }
 
 	public interface ISelectionSet
 	{
@@ -204,8 +201,6 @@ namespace ESRI.ArcGIS.Geodatabase
 				new Field("OBJECTID", esriFieldType.esriFieldTypeOID),
 				new Field("Shape", esriFieldType.esriFieldTypeGeometry) }.Concat(fields));
 		}
-
-		public string AliasName { get { return Name; } }
 	}
 
 	/// <summary>A left join of a destination table onto a source table; field names are qualified.</summary>

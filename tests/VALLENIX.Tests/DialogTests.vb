@@ -111,6 +111,7 @@ Public Class DialogTests
         Assert.StartsWith("Labels Do Not Auto Refresh!: IMPORTANT", seen(1))
         Assert.StartsWith("Skipped Symbols!: Some legend symbols", seen(2))
         Assert.True(host.Doc.IsDirty)
+        Assert.False(CType(host.App.StatusBar, ESRI.ArcGIS.Framework.StatusBar).Animating)
         Assert.Equal(1, CType(host.Doc.CurrentContentsView, ContentsView).RefreshCount)
         Assert.Contains(New KeyValuePair(Of String, String)("City", "2 in City"), host.Legend.Items)
         Assert.Equal("[NAME].Count in $$VALUE", host.StoredExpression())
