@@ -236,10 +236,10 @@ namespace ELDAREL
 			m_sDSName = pDataset.Name;
 			m_sDSCategory = pDataset.Category;
 			// Personal geodatabases take field names in square brackets, other sources in quotes.
-			if (Strings.InStr(1, m_sDSCategory, "Personal Geodatabase", CompareMethod.Text) > 0) {
-				m_sFieldDelimiterLeft = "[";
-				m_sFieldDelimiterRight = "]";
-			}
+			// Set for each layer, so a labeler used on another layer does not keep the last one's.
+			bool bPersonal = Strings.InStr(1, m_sDSCategory, "Personal Geodatabase", CompareMethod.Text) > 0;
+			m_sFieldDelimiterLeft = bPersonal ? "[" : "\"";
+			m_sFieldDelimiterRight = bPersonal ? "]" : "\"";
 			m_sJoinedFieldDelimiterLeft = m_sFieldDelimiterLeft;
 			m_sJoinedFieldDelimiterRight = m_sFieldDelimiterRight;
 
