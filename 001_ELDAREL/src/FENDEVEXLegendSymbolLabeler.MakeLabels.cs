@@ -44,7 +44,7 @@ namespace ELDAREL
 					string sLabel = ((ESRI.ArcGIS.Carto.ISimpleRenderer)pRenderer).Label;
 					pClasses.Add(NewClass(sLabel, sLabel));
 					foreach (ESRI.ArcGIS.Geodatabase.IRow pRow in ScopedRows(pLayer)) {
-						((Collection)((Collection)pClasses[1])[3]).Add(pRow);
+						ClassRows(pClasses, 1).Add(pRow);
 					}
 				} else if (pRenderer is ESRI.ArcGIS.Carto.IUniqueValueRenderer) {
 					ESRI.ArcGIS.Carto.IUniqueValueRenderer pUVRenderer = (ESRI.ArcGIS.Carto.IUniqueValueRenderer)pRenderer;
@@ -72,7 +72,7 @@ namespace ELDAREL
 								break;
 							}
 						}
-						if (lClass <= pClasses.Count) ((Collection)((Collection)pClasses[lClass])[3]).Add(pRow);
+						if (lClass <= pClasses.Count) ClassRows(pClasses, lClass).Add(pRow);
 					}
 				} else if (pRenderer is ESRI.ArcGIS.Carto.IClassBreaksRenderer) {
 					ESRI.ArcGIS.Carto.IClassBreaksRenderer pCBRenderer = (ESRI.ArcGIS.Carto.IClassBreaksRenderer)pRenderer;
@@ -90,7 +90,7 @@ namespace ELDAREL
 						for (int X = 0; X < pCBRenderer.BreakCount; X++) {
 							double dLower = (X == 0) ? pCBRenderer.MinimumBreak : pCBRenderer.get_Break(X - 1);
 							if (((X == 0) ? dValue >= dLower : dValue > dLower) && dValue <= pCBRenderer.get_Break(X)) {
-								((Collection)((Collection)pClasses[X + 1])[3]).Add(pRow);
+								ClassRows(pClasses, X + 1).Add(pRow);
 								break;
 							}
 						}
@@ -109,7 +109,7 @@ namespace ELDAREL
 						pClass.Remove(2);
 						pClass.Add(pOriginalLabels[X], null, 2, null);
 					}
-					Collection pRows = (Collection)pClass[3];
+					Collection pRows = ClassRows(pClasses, X);
 					bool bAllOther = (pRenderer is ESRI.ArcGIS.Carto.IUniqueValueRenderer) && X > ((ESRI.ArcGIS.Carto.IUniqueValueRenderer)pRenderer).ValueCount;
 					if (bAllOther && !pUpdateAllOtherValues) {
 						pLabels.Add("$$SKIPPED");
@@ -299,6 +299,12 @@ namespace ELDAREL
 			pClass.Add(pLabel);
 			pClass.Add(new Collection());
 			return pClass;
+		}
+
+		/// <summary>The rows of class lClass (1-based) in pClasses.</summary>
+		private static Collection ClassRows(Collection pClasses, int lClass)
+		{
+			return (Collection)((Collection)pClasses[lClass])[3];
 		}
 
 		/// <summary>Joins the parts of pPartsList into the label of one class (value, label, rows).</summary>
