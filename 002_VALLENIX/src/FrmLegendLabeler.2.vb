@@ -44,6 +44,7 @@ Partial Friend Class FrmLegendLabeler
         Else
             ' The setting is stored as the string "TRUE" or "FALSE", not as a registry number.
             pSubKey.SetValue("Show Auto Refresh Message", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -72,6 +73,7 @@ LocalError:
             MsgBox("Error attempting to find saved settings!  Please reinstall the Legend Symbol Labeler!", MsgBoxStyle.Critical, "Unable to Save Settings")
         Else
             pSubKey.SetValue("Show Skipped Items Message", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -106,6 +108,7 @@ LocalError:
             MsgBox("Error attempting to find saved settings!  Please reinstall the Legend Symbol Labeler!", MsgBoxStyle.Critical, "Unable to Save Settings")
         Else
             pSubKey.SetValue("Show Introduction Tab", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -139,6 +142,7 @@ LocalError:
             MsgBox("Error attempting to find saved settings!  Please reinstall the Legend Symbol Labeler!", MsgBoxStyle.Critical, "Unable to Save Settings")
         Else
             pSubKey.SetValue("Show Purchase Tab", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -172,6 +176,7 @@ LocalError:
             MsgBox("Error attempting to find saved settings!  Please reinstall the Legend Symbol Labeler!", MsgBoxStyle.Critical, "Unable to Save Settings")
         Else
             pSubKey.SetValue("Show Register Tab", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -200,6 +205,7 @@ LocalError:
             MsgBox("Error attempting to find saved settings!  Please reinstall the Legend Symbol Labeler!", MsgBoxStyle.Critical, "Unable to Save Settings")
         Else
             pSubKey.SetValue("Wrap Labels", strValue)
+            pSubKey.Close()
         End If
 
         Exit Sub
@@ -333,6 +339,11 @@ LocalError:
             TxtExpression.SelectedText = "$$VALUE"
         Else
             iFieldIndex = pDisplayTableTable.FindField(strFieldName)
+            ' No entry selected, or a name not in the table, gives -1 and inserts nothing.
+            If iFieldIndex < 0 Then
+                MsgBox("Field """ & strFieldName & """ was not found in the Layer's table!", MsgBoxStyle.Critical, "Invalid Field!")
+                Exit Sub
+            End If
             pField = pFields.Field(iFieldIndex)
             strFieldType = pField.Type
 

@@ -137,7 +137,10 @@ Partial Public Class clsExtension
             ' This must match the ProgId attribute on ELDARELCommand.
             pUID.Value = "VALLENIX.ELDARELCommand"
 
-            pCommandBar.Add(pUID, position)
+            ' The menu is kept with the document, so the command is added only when it is not on
+            ' it yet.
+            pCommandItem = pCommandBar.Find(pUID)
+            If pCommandItem Is Nothing Then pCommandBar.Add(pUID, position)
         End If
 
         pUID = Nothing
@@ -174,7 +177,8 @@ Partial Public Class clsExtension
             pUID = New UIDClass
             pUID.Value = "VALLENIX.ELDARELCommand"
 
-            pCommandBar.Add(pUID, position)
+            pCommandItem = pCommandBar.Find(pUID)
+            If pCommandItem Is Nothing Then pCommandBar.Add(pUID, position)
         End If
 
         pUID = Nothing

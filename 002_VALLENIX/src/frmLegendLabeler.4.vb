@@ -60,8 +60,13 @@ Partial Friend Class FrmLegendLabeler
                 pTable = pDTable.DisplayTable
                 pFields = pTable.Fields
 
-                ' Expects sFieldName to exist in that table; FindField gives -1 when it does not.
+                ' FindField gives -1 for a name not in that table, or for no entry selected. That is
+                ' reported, and the apply handler below still runs.
                 iFieldIndex = pTable.FindField(sFieldName)
+                If iFieldIndex < 0 Then
+                    MsgBox("Field """ & sFieldName & """ was not found in the Layer's table!", MsgBoxStyle.Critical, "Field Information")
+                    Exit Select
+                End If
                 pField = pFields.Field(iFieldIndex)
 
                 sText = sText & "FIELD INFORMATION" & vbCrLf & vbCrLf

@@ -77,6 +77,7 @@ namespace ESRI.ArcGIS.Framework
 	public interface ICommandBar : ICommandItem
 	{
 		ICommandItem Add(IUID ID, ref object index);
+		ICommandItem Find(object identifier, bool noRecurse = false);
 	}
 
 	public interface ICommandBars { ICommandItem Find(object identifier); }
@@ -99,11 +100,26 @@ namespace ESRI.ArcGIS.Framework
 		IStatusBar StatusBar { get; }
 	}
 
+	/// <summary>A command on a command bar, by its ProgId.</summary>
+	public class CommandItem : ICommandItem { public string ID; }
+
 	public class CommandBar : ICommandBar
 	{
-		/// <summary>The ProgIds added, in order.</summary>
-		public List<string> Items { get; } = new List<string>();
-		public ICommandItem Add(IUID ID, ref object index) { Items.Add(Convert.ToString(ID.Value)); return null; }
+		/// <summary>The commands added, in order.</summary>
+		public List<CommandItem> Items { get; } = new List<CommandItem>();
+
+		public ICommandItem Add(IUID ID, ref object index)
+		{
+			var item = new CommandItem { ID = Convert.ToString(ID.Value) };
+			Items.Add(item);
+			return item;
+		}
+
+		public ICommandItem Find(object identifier, bool noRecurse = false)
+		{
+			string id = identifier is IUID uid ? Convert.ToString(uid.Value) : Convert.ToString(identifier);
+			return Items.Find(i => string.Equals(i.ID, id, StringComparison.OrdinalIgnoreCase));
+		}
 	}
 
 	/// <summary>ArcMap's command bars by ProgId, the feature layer context menu among them.</summary>

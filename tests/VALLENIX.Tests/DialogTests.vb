@@ -34,10 +34,13 @@ Public Class DialogTests
                                  f.TxtExpression.SelectionStart = f.TxtExpression.Text.Length
                                  f.LstLabelFields.SelectedItem = "$$VALUE"
                                  Modal.Click(f.CmdAddField)
+                                 f.LstLabelFields.ClearSelected()
+                                 Modal.Click(f.CmdAddField)
                                  Assert.Equal("[POP].Sum[NAME].Last$$VALUE", f.TxtExpression.Text)
-                             End Sub, Pick(".Sum", 9), Pick(".Last", 3), Modal.Press("OK"))
+                             End Sub, Pick(".Sum", 9), Pick(".Last", 3), Modal.Press("OK"), Modal.Press("OK"))
 
         Assert.Equal("Invalid Field Type!: Can't summerize Geometry or Blob Fields", seen(3))
+        Assert.Equal("Invalid Field!: Field """" was not found in the Layer's table!", seen(4))
     End Sub
 
     <Fact>
@@ -60,10 +63,13 @@ Public Class DialogTests
                                  f.TxtExpression.Text = "[NAME].Count"
                                  f.LstLabelFields.SelectedItem = "POP"
                                  Modal.Click(f.CmdShowType)
-                             End Sub, Modal.Press("OK"))
+                                 f.LstLabelFields.ClearSelected()
+                                 Modal.Click(f.CmdShowType)
+                             End Sub, Modal.Press("OK"), Modal.Press("OK"))
 
         Assert.Contains("NAME: POP" & vbCrLf & "ALIAS: POP" & vbCrLf & "TYPE: esriFieldTypeInteger", seen(1))
         Assert.StartsWith("LAYER: towns", seen(1))
+        Assert.Equal("Field Information: Field """" was not found in the Layer's table!", seen(2))
         Assert.Equal({"2", "2", "Hamlet", "1"}, host.Labels())
     End Sub
 
