@@ -77,7 +77,7 @@ namespace ESRI.ArcGIS.Framework
 	public interface ICommandBar : ICommandItem
 	{
 		ICommandItem Add(IUID ID, ref object index);
-		ICommandItem Find(object identifier, bool noRecurse = false);
+		ICommandItem Find(object identifier);
 	}
 
 	public interface ICommandBars { ICommandItem Find(object identifier); }
@@ -100,25 +100,19 @@ namespace ESRI.ArcGIS.Framework
 		IStatusBar StatusBar { get; }
 	}
 
-	/// <summary>A command on a command bar, by its ProgId.</summary>
-	public class CommandItem : ICommandItem { public string ID; }
+	/// <summary>A command on a command bar.</summary>
+	public class CommandItem : ICommandItem { }
 
+	/// <summary>A command bar's commands by ProgId.</summary>
 	public class CommandBar : ICommandBar
 	{
-		/// <summary>The commands added, in order.</summary>
-		public List<CommandItem> Items { get; } = new List<CommandItem>();
+		private readonly Dictionary<string, CommandItem> m_items = new Dictionary<string, CommandItem>(StringComparer.OrdinalIgnoreCase);
 
-		public ICommandItem Add(IUID ID, ref object index)
-		{
-			var item = new CommandItem { ID = Convert.ToString(ID.Value) };
-			Items.Add(item);
-			return item;
-		}
+		public ICommandItem Add(IUID ID, ref object index) { return m_items[CommandBars.ProgId(ID)] = new CommandItem(); }
 
-		public ICommandItem Find(object identifier, bool noRecurse = false)
+		public ICommandItem Find(object identifier)
 		{
-			string id = identifier is IUID uid ? Convert.ToString(uid.Value) : Convert.ToString(identifier);
-			return Items.Find(i => string.Equals(i.ID, id, StringComparison.OrdinalIgnoreCase));
+			return m_items.TryGetValue(CommandBars.ProgId(identifier), out CommandItem item) ? item : null;
 		}
 	}
 
@@ -130,8 +124,13 @@ namespace ESRI.ArcGIS.Framework
 
 		public ICommandItem Find(object identifier)
 		{
-			string id = identifier is IUID uid ? Convert.ToString(uid.Value) : Convert.ToString(identifier);
-			return m_bars.TryGetValue(id, out CommandBar bar) ? bar : null;
+			return m_bars.TryGetValue(ProgId(identifier), out CommandBar bar) ? bar : null;
+		}
+
+		/// <summary>The ProgId of a UID, or the identifier itself.</summary>
+		internal static string ProgId(object identifier)
+		{
+			return identifier is IUID uid ? Convert.ToString(uid.Value) : Convert.ToString(identifier);
 		}
 	}
 
