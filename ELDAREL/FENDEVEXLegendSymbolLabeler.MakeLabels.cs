@@ -130,7 +130,7 @@ namespace ELDAREL
 			} catch (System.Exception e) {
 				pMsg = e.Message;
 				if (pMsg == "")  pMsg = "Unknown Error in MakeLabels!";
-				if (pPopupResults) Interaction.MsgBox(pMsg, (Microsoft.VisualBasic.MsgBoxStyle)(Microsoft.VisualBasic.MsgBoxStyle.Critical), "Invalid Expression!");
+				if (pPopupResults) Interaction.MsgBox(pMsg, MsgBoxStyle.Critical, "Invalid Expression!");
 
 				pStatus = false;
 				return pStatus;
@@ -163,9 +163,9 @@ namespace ELDAREL
 				if (bResult) {
 					string sText = pMsg;
 					if (pDetailed) sText = sText + "\r\n\r\nSample Label:\r\n" + System.Convert.ToString(pSampleLabel);
-					Interaction.MsgBox(sText, (Microsoft.VisualBasic.MsgBoxStyle)(Microsoft.VisualBasic.MsgBoxStyle.Information), "Expression Verified");
+					Interaction.MsgBox(sText, MsgBoxStyle.Information, "Expression Verified");
 				} else {
-					Interaction.MsgBox(pMsg, (Microsoft.VisualBasic.MsgBoxStyle)(Microsoft.VisualBasic.MsgBoxStyle.Critical), "Invalid Expression!");
+					Interaction.MsgBox(pMsg, MsgBoxStyle.Critical, "Invalid Expression!");
 				}
 			}
 			return bResult;

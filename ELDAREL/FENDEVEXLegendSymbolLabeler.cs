@@ -199,7 +199,7 @@ namespace ELDAREL
 			} catch (System.Exception e) {
 				pMsg = e.Message;
 				if (pMsg == "")  pMsg = "Unknown Error in ResetLabels!";
-				if (pPopupResults) Interaction.MsgBox(pMsg, (Microsoft.VisualBasic.MsgBoxStyle)(Microsoft.VisualBasic.MsgBoxStyle.Critical), "Invalid Expression!");
+				if (pPopupResults) Interaction.MsgBox(pMsg, MsgBoxStyle.Critical, "Invalid Expression!");
 
 				pStatus = false;
 				return pStatus;
@@ -224,7 +224,6 @@ namespace ELDAREL
 				object sValue = null;
 				object sLabel = null;
 				ESRI.ArcGIS.Carto.IUniqueValueRenderer pUVRenderer = null;
-				ESRI.ArcGIS.Carto.IFeatureLayer pFLayer = null;
                 
 				pGLayer = (ESRI.ArcGIS.Carto.IGeoFeatureLayer)pLayer;
 				pLyrFRenderer = pGLayer.Renderer;
@@ -371,7 +370,7 @@ namespace ELDAREL
 			} catch (System.Exception e) {
 				pMsg = e.Message + " " + System.Convert.ToString(Information.Erl());
 				if (pMsg == "")  pMsg = "Unknown Error in SetLabels!";
-				if (pPopupResults) Interaction.MsgBox(pMsg, (Microsoft.VisualBasic.MsgBoxStyle)(Microsoft.VisualBasic.MsgBoxStyle.Critical), "Invalid Expression!");
+				if (pPopupResults) Interaction.MsgBox(pMsg, MsgBoxStyle.Critical, "Invalid Expression!");
 
 				pStatus = false;
 				return pStatus;
@@ -393,10 +392,10 @@ namespace ELDAREL
                 pPartsList = new Collection();
 				pMsg = "Expression is Valid";
 				int lChar = 1;
-				string pChar = "None";
+				string pState = "None";
 				int lLast = 1;
 				int lFLast = 1;
-                string pKind = "";
+                string pChar = "";
 				// Line breaks and tabs are stripped before parsing. An expression typed over
 				// several lines therefore behaves exactly like the same text on one line.
 				pExpression = Strings.Replace(pExpression, "\r\n", "", 1, -1, CompareMethod.Text);
@@ -428,47 +427,45 @@ namespace ELDAREL
                         //Iterate thru expression...
 						while (lChar <= Strings.Len(pExpression) + 1) {
 
-							// pChar is the parser state: "None" before any bracket, "Open" after
+							// pState is the parser state: "None" before any bracket, "Open" after
 							// "[", and "Close" after "]". lLast marks the last "[" and lFLast the
 							// last "]".
-							pKind = Strings.Mid(pExpression, lChar, 1);
-							if (string.Compare(pKind, "[", true) == 0) {
+							pChar = Strings.Mid(pExpression, lChar, 1);
+							if (string.Compare(pChar, "[", true) == 0) {
 
-								if (string.Compare(pChar, "Open", true)==0) {
+								if (string.Compare(pState, "Open", true)==0) {
 									pMsg = "Missing close bracket (\"]\") or nested field names!";
 									pStatus = false;
 									return pStatus;
-								} else if (string.Compare(pChar, "Close", true)==0) {
+								} else if (string.Compare(pState, "Close", true)==0) {
 									// Text between the previous "]" and this "[" becomes its own
 									// parts. For example, "[A] - [B]" yields Field A, Text " - ",
 									// Field B.
 									int llast = lFLast + 1;
 									string pText = Strings.Mid(pExpression, llast, (lChar - llast));
-									Collection pCColl = new Collection();
-									pCColl = EvaluateText(ref pText);
+									Collection pCColl = EvaluateText(ref pText);
 									foreach (Collection pCColl2 in pCColl) {
 										pPartsList.Add(pCColl2);
 									}
-								} else if (string.Compare(pChar, "None", true)==0 & lChar > 1) {
+								} else if (string.Compare(pState, "None", true)==0 & lChar > 1) {
 									string pText = Strings.Mid(pExpression, 1, lChar - 1);
-									Collection pCColl = new Collection();
-									pCColl = EvaluateText(ref pText);
+									Collection pCColl = EvaluateText(ref pText);
 									foreach (Collection pCColl2 in pCColl) {
 										pPartsList.Add(pCColl2);
 									}
 								}
-								pChar = "Open";
+								pState = "Open";
 								lLast = lChar;
-							} else if (string.Compare(pKind, "]", true)==0) {
-								if (string.Compare(pChar, "Close", true)==0) {
+							} else if (string.Compare(pChar, "]", true)==0) {
+								if (string.Compare(pState, "Close", true)==0) {
 									pMsg = "Missing Open bracket (\"[\") or nested field names!";
 									pStatus = false;
 									return pStatus;
-								} else if (string.Compare(pChar, "None", true)==0) {
+								} else if (string.Compare(pState, "None", true)==0) {
 									pMsg = "Missing close bracket (\"]\") or nested field names!";
 									pStatus = false;
 									return pStatus;
-								} else if (string.Compare(pChar, "Open", true)==0) {
+								} else if (string.Compare(pState, "Open", true)==0) {
 									// "[" directly followed by "]" leaves no name between them, so
 									// it is rejected.
 									if (((lChar == lLast + 1))) {
@@ -492,13 +489,12 @@ namespace ELDAREL
 									pCModifier.Add("");
 									pCModifier.Add("");
 									pCModifiers.Add(pCModifier);
-									Collection pCTemp = new Collection();
 
                                     // EvaluateFieldModifiers may read past the "]" and returns
                                     // (success, message, new position, modifiers). lChar jumps to
                                     // that position, so the modifier text is never parsed as
                                     // literal text.
-                                    pCTemp = EvaluateFieldModifiers(ref pExpression, ref lChar, ref lLast);
+                                    Collection pCTemp = EvaluateFieldModifiers(ref pExpression, ref lChar, ref lLast);
 									if (!(pCTemp is Collection)) {
 										pMsg = "Unknown error evaluating expression!";
 										pStatus = false;
@@ -526,18 +522,17 @@ namespace ELDAREL
 									pPartsList.Add(pCPart);
 									}
                                 
-								pChar = "Close";
+								pState = "Close";
 								lFLast = lChar;
 							}
 							// At the last character, text after the final "]" is flushed. For
 							// example, "[POP] people" adds Text " people" after Field POP.
 							if (lChar == Strings.Len(pExpression)) {
-								if (string.Compare(pChar, "Close", true)==0) {
+								if (string.Compare(pState, "Close", true)==0) {
 									if (lChar > lFLast) {
 										int llast = lFLast + 1;
 										string pText = Strings.Mid(pExpression, llast, lChar - llast + 1);
-										Collection pCColl = new Collection();
-										pCColl = EvaluateText(ref pText);
+										Collection pCColl = EvaluateText(ref pText);
 										foreach (Collection pCColl2 in pCColl) {
 											pPartsList.Add(pCColl2);
 										}
@@ -550,7 +545,7 @@ namespace ELDAREL
                         
 
 						// A "[" still open after the loop means the last field was never closed.
-						if (string.Compare(pChar, "Open", true)==0) {
+						if (string.Compare(pState, "Open", true)==0) {
 							pMsg = "Missing close bracket (\"]\")!";
 							pStatus = false;
 							return pStatus;
@@ -739,11 +734,11 @@ namespace ELDAREL
 		/// </summary>
 		private object ModifyValue(ref object pValue, ref string pModifier, ref object pParameter1, ref object pParameter2)
 		{
-            object pModValue = null;
+            object pEntryValue = null;
 			try {
                 // Holds the entry value for the catch path. pValue is ref and may already be
                 // reassigned when a later step throws.
-                pModValue = pValue;
+                pEntryValue = pValue;
                 switch ((pModifier ?? "").ToUpperInvariant())
                 {
                     case "ABS":
@@ -846,7 +841,7 @@ namespace ELDAREL
                 return pValue;
 
 			} catch (Exception) {
-				return pModValue;
+				return pEntryValue;
 			}
 
 		}
