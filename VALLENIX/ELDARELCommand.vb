@@ -108,7 +108,6 @@ Public NotInheritable Class ELDARELCommand
             Dim pActiveView As IActiveView = pMxDoc.ActiveView
             Dim pCV As IContentsView = pMxDoc.CurrentContentsView
             Dim pFeatureLayer As IGeoFeatureLayer
-            Dim pLegend As ILegend
             Dim pFeatureRenderer As IFeatureRenderer
 
             ' Reset on every call, so a True left by OnCreate does not carry over.
@@ -151,14 +150,12 @@ Public NotInheritable Class ELDARELCommand
             Dim pFLDef As IFeatureLayerDefinition
             Dim pFeatureSelection As IFeatureSelection
             Dim pFormLabeler As FrmLegendLabeler
-            Dim pLegend As ILegend
             Dim pFeatureRenderer As IFeatureRenderer
             Dim pUVR As IUniqueValueRenderer
-            Dim pRendererClasses As IRendererClasses
             Dim i As Short
             Dim fldName As String
             Dim bEnableDefinitionQuery As Boolean
-            Dim lExpression As String
+            Dim sExpression As String
             Dim pBVR As IBivariateRenderer
 
             'Get Pointers to essential Objects
@@ -241,12 +238,12 @@ Public NotInheritable Class ELDARELCommand
             pFormLabeler.LstLabelFields.SetSelected(0, True)
 
             ' Read Expression if It exists
-            lExpression = ""
+            sExpression = ""
             ' This returns an empty string when the layer holds no stored expression, so the text
             ' box then starts empty.
-            lExpression = LoadExpressionFromLayer(pGeoFeatureLayer)
-            pFormLabeler.OriginalExpression = lExpression
-            pFormLabeler.TxtExpression.Text = lExpression
+            sExpression = LoadExpressionFromLayer(pGeoFeatureLayer)
+            pFormLabeler.OriginalExpression = sExpression
+            pFormLabeler.TxtExpression.Text = sExpression
 
 
             ' This runs before ShowDialog, while the form's control handles have not yet been
@@ -256,8 +253,7 @@ Public NotInheritable Class ELDARELCommand
             pFormLabeler.ShowDialog()
 
         Catch ex As Exception
-            ' Chr(13) & Chr(10) ends the message with a CR LF line break.
-            HandledExceptionManager.ShowDialog("An error has occured while attempting to open the Legend Symbol Labeler" & Chr(13) & Chr(10), "", "", ex, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, HandledExceptionManager.UserErrorDefaultButton.Default)
+            HandledExceptionManager.ShowDialog("An error has occured while attempting to open the Legend Symbol Labeler" & vbCrLf, "", "", ex, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation, HandledExceptionManager.UserErrorDefaultButton.Default)
         End Try
     End Sub
 
@@ -272,13 +268,13 @@ Public NotInheritable Class ELDARELCommand
     ''' them matches, or an error occurs.
     ''' </summary>
     Public Function LoadExpressionFromLayer(ByRef pLayer As ILayer) As String
-        Dim lExpression As String
-        Dim vPtr As Object
+        Dim sExpression As String
+        Dim i As Object
         Dim pLayerExtensions As ILayerExtensions
         Dim pExtension As stdole.IUnknown
         Dim pPropertySet As IPropertySet
         Dim propValue As String
-		lExpression = ""
+		sExpression = ""
         Dim bFoundExpression As Boolean
 		bFoundExpression = False
 		' A property set without this property raises an error on GetProperty. Resume Next skips
@@ -287,8 +283,8 @@ Public NotInheritable Class ELDARELCommand
 		pLayerExtensions = pLayer
         If Not pLayerExtensions Is Nothing Then
             ' When ExtensionCount is zero the loop body never runs.
-            For vPtr = 0 To pLayerExtensions.ExtensionCount - 1
-                pExtension = pLayerExtensions.Extension(vPtr)
+            For i = 0 To pLayerExtensions.ExtensionCount - 1
+                pExtension = pLayerExtensions.Extension(i)
                 If TypeOf pExtension Is IPropertySet Then
                     'Only bother with a property set if we have an item to store
                     pPropertySet = pExtension
@@ -304,9 +300,9 @@ Public NotInheritable Class ELDARELCommand
             Next
         End If
 		If bFoundExpression Then
-			lExpression = propValue
+			sExpression = propValue
 		End If
-		Return lExpression
+		Return sExpression
 	End Function
 
 

@@ -43,7 +43,6 @@ Partial Friend Class FrmLegendLabeler
                 Dim pField As IField
                 Dim iFieldIndex As Short
                 Dim pFields As IFields
-                Dim strLayerName As String
                 Dim pFeatureLayer As IGeoFeatureLayer
                 Dim pTable As ESRI.ArcGIS.Geodatabase.ITable
                 Dim nlen As Integer

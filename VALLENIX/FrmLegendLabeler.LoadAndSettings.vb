@@ -406,7 +406,7 @@ RegisterError:
         Dim WrapLength As String
 
         Dim ShowIntroduction As String
-        Dim ShowPruchase As String
+        Dim ShowPurchase As String
         Dim ShowRegister As String
         Dim RK As RegistryKey
         Dim subKey As RegistryKey
@@ -426,11 +426,11 @@ RegisterError:
       WrapLabels = subKey.GetValue("Wrap Labels")
       WrapLength = subKey.GetValue("Wrap Length")
       ShowIntroduction = subKey.GetValue("Show Introduction Tab")
-      ShowPruchase = subKey.GetValue("Show Purchase Tab")
+      ShowPurchase = subKey.GetValue("Show Purchase Tab")
       ShowRegister = subKey.GetValue("Show Register Tab")
 
       ' The purchase and register tabs are always hidden, whatever values are stored.
-      ShowPruchase = "FALSE"
+      ShowPurchase = "FALSE"
       ShowRegister = "FALSE"
 
       ' Option Compare Text makes these comparisons case-insensitive, so "true" also counts as
@@ -466,7 +466,7 @@ RegisterError:
          Me.SSTab1.TabPages.RemoveByKey("TabPageIntroduction")
       End If
 
-      If ShowPruchase = "TRUE" Then
+      If ShowPurchase = "TRUE" Then
          Me.chkShowPurchase.CheckState = System.Windows.Forms.CheckState.Checked
       Else
          Me.chkShowPurchase.CheckState = System.Windows.Forms.CheckState.Unchecked
